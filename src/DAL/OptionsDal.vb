@@ -2,7 +2,7 @@ Imports System.Data.Entity
 Imports System.Text
 Imports System.Diagnostics.CodeAnalysis
 Imports DocuProCommon.Criteria
-Imports DocuProCommon.Entities
+Imports DocuProCommon.Entities.DocumentPro
 Imports SoldaZa.Data
 
 Namespace DAL

@@ -1,8 +1,8 @@
 Imports System.Data.Entity
 Imports System.Data.SqlClient
-Imports BrateNoCommon.Core.Attributes
-Imports BrateNoCommon.Entities.iDocCounty
-Imports BrateNoCommon.Enums
+Imports DocuProCommon.Core.Attributes
+Imports DocuProCommon.Entities.iDocCounty
+Imports DocuProCommon.Enums
 Imports SoldaZa.Data
 
 Namespace DAL

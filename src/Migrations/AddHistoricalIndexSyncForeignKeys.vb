@@ -1,4 +1,4 @@
-Imports BrateNoCommon.POCO
+Imports DocuProCommon.POCO
 Imports System.Data.Entity.Migrations
 
 

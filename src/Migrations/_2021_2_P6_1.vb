@@ -1,5 +1,5 @@
 Imports System.Data.Entity.Migrations
-Imports BrateNoCommon.POCO
+Imports DocuProCommon.POCO
 
 Namespace Migrations
     Public Partial Class _2021_2_P6_1

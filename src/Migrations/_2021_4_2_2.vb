@@ -1,5 +1,5 @@
 Imports System.Data.Entity.Migrations
-Imports BrateNoCommon.POCO
+Imports DocuProCommon.POCO
 
 Namespace Migrations
     Public Partial NotInheritable Class _2021_4_2_2

@@ -1,6 +1,6 @@
 Imports BrateNoCommon.Extensions
 Imports BrateNoCommon.Maps
-Imports BrateNoCommon.Entities
+Imports DocuProCommon.Entities
 Imports BrateNoCommon.Resources
 Imports SoldaZa.Data
 Imports SoldaZa.Repositories
@@ -14,9 +14,10 @@ Imports System.Data.Entity.Core.Objects
 Imports MoreLinq
 Imports Z.EntityFramework.Extensions
 Imports BrateNoCommon.Enums
-Imports BrateNoCommon.Core.Attributes
+Imports DocuProCommon.Core.Attributes
 Imports System.Data.SqlClient
 
+Namespace DAL
 Public Class iDocSyncDal
 
 
@@ -47,7 +48,7 @@ Public Class iDocSyncDal
     Public Function GetListOfSyncQueueItems() As List(Of RecordSyncQueueEntity)
         Dim RecordsSyncQueueEntityList As New List(Of RecordSyncQueueEntity)()
 
-        Using ctx As New BrateNoDataContext()
+        Using ctx As New DocuProDataContext(_connectionString)
             ' There is no filter or ordering, so every queued row comes back in whatever order the
             ' database returns.
             Dim RecordsSyncQueueEntityQuery As IQueryable(Of RecordSyncQueueEntity) = From recordSyncQueueEntity As RecordSyncQueueEntity In ctx.RecordSyncQueueEntities Select recordSyncQueueEntity
@@ -62,3 +63,4 @@ Public Class iDocSyncDal
 
 #End Region
 End Class
+End Namespace
