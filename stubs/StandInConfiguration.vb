@@ -38,12 +38,4 @@ Public Class StandInProviderFactory
     Public Overrides Function CreateConnection() As DbConnection
         Return New StandInConnection()
     End Function
-
-    Public Overrides Function CreateCommand() As DbCommand
-        Return New StandInCommand()
-    End Function
-
-    Public Overrides Function CreateParameter() As DbParameter
-        Return New Microsoft.Data.Sqlite.SqliteParameter()
-    End Function
 End Class
