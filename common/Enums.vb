@@ -5,7 +5,6 @@ Namespace DocuProCommon.Enums
     ''' Why a member is left out of code coverage.
     ''' </summary>
     Public Enum ExcludeFromCodeCoverageReasons
-        None
         PertainsToTheConstructor
         Untestable
         PertainsToDataInsertion
