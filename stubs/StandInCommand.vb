@@ -68,21 +68,19 @@ Public Class StandInCommand
     ''' TOP (n), INSERT and DELETE without INTO and FROM, N'' literals, @@ROWCOUNT and
     ''' scope_identity(), and the missing ; between the statements of one command.
     ''' </summary>
-    Public Shared Function ToSqlite(sql As String) As String
+    Private Shared Function ToSqlite(sql As String) As String
         sql = sql.Replace("[dbo].", String.Empty)
         sql = Regex.Replace(sql, "\bINSERT\s+(?!INTO\b)", "INSERT INTO ", RegexOptions.IgnoreCase)
         sql = Regex.Replace(sql, "\bDELETE\s+(?!FROM\b)", "DELETE FROM ", RegexOptions.IgnoreCase)
         sql = Regex.Replace(sql, "(?<![\w'])N'", "'")
         sql = sql.Replace("@@ROWCOUNT > 0", "changes() > 0").Replace("scope_identity()", "last_insert_rowid()")
         sql = SeparateStatements(sql)
-        Dim top = Regex.Match(sql, "\bTOP\s*\((\d+)\)\s*", RegexOptions.IgnoreCase)
-        While top.Success
+        Do
+            Dim top = Regex.Match(sql, "\bTOP\s*\((\d+)\)\s*", RegexOptions.IgnoreCase)
+            If Not top.Success Then Return sql
             sql = sql.Remove(top.Index, top.Length)
-            Dim scopeEnd = EndOfScope(sql, top.Index)
-            sql = sql.Insert(scopeEnd, " LIMIT " & top.Groups(1).Value & " ")
-            top = Regex.Match(sql, "\bTOP\s*\((\d+)\)\s*", RegexOptions.IgnoreCase)
-        End While
-        Return sql
+            sql = sql.Insert(EndOfScope(sql, top.Index), " LIMIT " & top.Groups(1).Value & " ")
+        Loop
     End Function
 
     ''' <summary>
@@ -92,14 +90,15 @@ Public Class StandInCommand
     Private Shared Function SeparateStatements(sql As String) As String
         Dim result As New StringBuilder()
         Dim depth = 0
+        Dim before = String.Empty
         For Each line In sql.Split(ControlChars.Lf)
-            Dim before = result.ToString().TrimEnd()
             If depth = 0 AndAlso before.Length > 0 AndAlso
                Regex.IsMatch(line, "^\s*(SELECT|INSERT|UPDATE|DELETE)\b", RegexOptions.IgnoreCase) AndAlso
                Not Regex.IsMatch(before, "(;|\bUNION|\bALL|\bEXCEPT|\bINTERSECT)$", RegexOptions.IgnoreCase) Then
                 result.Append(";")
             End If
             result.Append(line).Append(ControlChars.Lf)
+            If line.Trim().Length > 0 Then before = line.TrimEnd()
             depth += line.Count(Function(c) c = "("c) - line.Count(Function(c) c = ")"c)
         Next
         Return result.ToString()
