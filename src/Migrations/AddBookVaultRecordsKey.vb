@@ -46,6 +46,7 @@ Namespace Migrations
         Public ReadOnly Property UpdateDescriptions As List(Of DBUpdate) Implements IDBUpdate.UpdateDescriptions
             Get
                 Dim dbUpdates As New List(Of DBUpdate)
+                ' Recorded under sprint 3, like the migrations written before it; the _2017_3_2 in the Id is not its release.
                 dbUpdates.Add(New DBUpdate("Adding 'Add Book Vault Records' security key", SPRINT_3_RELEASE_VERSION))
                 Return dbUpdates
             End Get
