@@ -31,9 +31,9 @@ Namespace DAL
                     ' The value is UTF-8 encoded and then Base64 encoded before encryption. A
                     ' reader must decrypt and then Base64-decode it.
                     Dim input As Byte() = Encoding.UTF8.GetBytes(criteria.OptionValue)
-                    Dim returnValue As String = Convert.ToBase64String(input)
+                    Dim base64Value As String = Convert.ToBase64String(input)
                     Dim security As DocuProSecUtil.Security = New DocuProSecUtil.Security
-                    optionEntity.OptionValue = security.Encrypt(returnValue, criteria.EncryptionKey)
+                    optionEntity.OptionValue = security.Encrypt(base64Value, criteria.EncryptionKey)
                 Else
                     optionEntity.OptionValue = criteria.OptionValue
                 End If
@@ -55,7 +55,6 @@ Namespace DAL
         End Sub
 
         Public Function GetOptionValue(criteria As OptionCriteria) As String
-            Dim returnValue As String
             Dim value As String
             Using applicationDbContext As DocuProDataContext = New DocuProDataContext(_connectionString)
                 Dim query = From foundOption In applicationDbContext.OptionEntities
@@ -70,12 +69,10 @@ Namespace DAL
             End Using
             ' A missing key and a blank stored value both give an empty string. A stored value is
             ' returned as is, without decryption.
-            returnValue = If(String.IsNullOrWhiteSpace(value), String.Empty, value)
-            Return returnValue
+            Return If(String.IsNullOrWhiteSpace(value), String.Empty, value)
         End Function
 
         Public Function DoesOptionExist(criteria As OptionCriteria) As Boolean
-            Dim returnValue As Boolean
             Dim exists As Boolean
             Using applicationDbContext As DocuProDataContext = New DocuProDataContext(_connectionString)
                 Dim query = From optionEntity In applicationDbContext.OptionEntities
@@ -101,8 +98,7 @@ Namespace DAL
                     Next
                 End If
             End Using
-            returnValue = exists
-            Return returnValue
+            Return exists
         End Function
 
         Public Sub SetOption(criteria As OptionCriteria)
@@ -114,10 +110,10 @@ Namespace DAL
                 If Not String.IsNullOrWhiteSpace(criteria.WorkstationName) Then query = query.Where(Function(optionEntity) optionEntity.Workstation = criteria.WorkstationName)
                 ' SingleOrDefault throws when more than one row matches, so duplicate rows must be
                 ' trimmed first. When no row matches, nothing is written and no row is created.
-                Dim optionEntity1 As OptionEntity = query.SingleOrDefault()
-                If optionEntity1 IsNot Nothing Then
+                Dim existingOption As OptionEntity = query.SingleOrDefault()
+                If existingOption IsNot Nothing Then
                     ' Stores the value as given, with no Base64 or encryption step.
-                    optionEntity1.OptionValue = criteria.OptionValue
+                    existingOption.OptionValue = criteria.OptionValue
                     applicationDbContext.SaveChanges()
                 End If
             End Using
