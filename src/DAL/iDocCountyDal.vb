@@ -255,37 +255,37 @@ Namespace DAL
 
         Public Function GetHistoricalIndexImage(ByVal relativePath As String, ByVal fileName As String,
                                                 ByVal pageNumber As Integer) As HistoricalIndexImageEntity
-            Dim iDocHistoricaLIndexImage As HistoricalIndexImageEntity
+            Dim iDocHistoricalIndexImage As HistoricalIndexImageEntity
             Using context As New iDocCountyDataContext(_connectionString)
                 ' An exact match on path, file name and page is tried first.
-                iDocHistoricaLIndexImage =
+                iDocHistoricalIndexImage =
                     (From ie In context.HistoricalIndexImageEntities
                      Where (ie.RelativePath = relativePath) And (ie.Filename = fileName) And (ie.PageNumber = pageNumber)
                      Select ie).SingleOrDefault()
                 ' The second lookup ignores the file name and matches on path and page only. It
                 ' throws if several images in that path share the page number.
-                If iDocHistoricaLIndexImage Is Nothing Then
-                    iDocHistoricaLIndexImage =
+                If iDocHistoricalIndexImage Is Nothing Then
+                    iDocHistoricalIndexImage =
                         (From ie In context.HistoricalIndexImageEntities
                          Where (ie.RelativePath = relativePath) And (ie.PageNumber = pageNumber)
                          Select ie).SingleOrDefault()
                 End If
             End Using
 
-            Return iDocHistoricaLIndexImage
+            Return iDocHistoricalIndexImage
         End Function
 
         Public Function GetHistoricalIndexImageByDocumentProHistoricalIndexImageId(
                 ByVal documentProImageId As Integer) As HistoricalIndexImageEntity
-            Dim iDocHistoricaLIndexImage As HistoricalIndexImageEntity
+            Dim iDocHistoricalIndexImage As HistoricalIndexImageEntity
             Using context As New iDocCountyDataContext(_connectionString)
                 ' Returns Nothing when no historical index image carries this id.
-                iDocHistoricaLIndexImage = (From ie In context.HistoricalIndexImageEntities
+                iDocHistoricalIndexImage = (From ie In context.HistoricalIndexImageEntities
                                             Where ie.DocumentProImageId = documentProImageId
                                             Select ie).SingleOrDefault()
             End Using
 
-            Return iDocHistoricaLIndexImage
+            Return iDocHistoricalIndexImage
         End Function
 
         Public Function GetLastAlertDate() As DateTime?
