@@ -42,7 +42,7 @@ Namespace Migrations
             ' This links the rows just inserted, found by name. The widget name must equal the
             ' enum's description or no link is made, and repeated names give one link per matching
             ' pair.
-            Me.Sql("INSERT INTO dbo.WidgetCatalogWidgets (WidgetID, CatalogID) " & "SELECT w.ID, wc.ID FROM dbo.Widgets w Cross Join dbo.WidgetCatalog wc WHERE w.Name = '" & (EnumHelpers.GetEnumDescription(WidgetControls.PendingWorkflowTasks) & ("'" & " AND wc.Name = 'Workflow'")))
+            Me.Sql("INSERT INTO dbo.WidgetCatalogWidgets (WidgetID, CatalogID) " & "SELECT w.ID, wc.ID FROM dbo.Widgets w Cross Join dbo.WidgetCatalog wc WHERE w.Name = '" & EnumHelpers.GetEnumDescription(WidgetControls.PendingWorkflowTasks) & "'" & " AND wc.Name = 'Workflow'")
         End Sub
 
         Public Overrides Sub Down()
@@ -50,11 +50,11 @@ Namespace Migrations
             ' inserted in Up.
             Const PENDINGID As Integer = WidgetControls.PendingWorkflowTasks
             ' Links are removed before the widget and catalog rows they point to.
-            Me.Sql(("DELETE FROM dbo.WidgetCatalogWidgets " _
-                            & ("WHERE [WidgetID] = (SELECT [ID] FROM dbo.Widgets WHERE [Name] = '" _
-                            & (EnumHelpers.GetEnumDescription(WidgetControls.PendingWorkflowTasks) & "')"))))
+            Me.Sql("DELETE FROM dbo.WidgetCatalogWidgets " _
+                            & "WHERE [WidgetID] = (SELECT [ID] FROM dbo.Widgets WHERE [Name] = '" _
+                            & EnumHelpers.GetEnumDescription(WidgetControls.PendingWorkflowTasks) & "')")
             Me.Sql("DELETE FROM dbo.WidgetCatalog" & " WHERE NAME = 'Workflow'")
-            Me.Sql(("DELETE FROM [dbo].[Widgets] WHERE [InternalKey] = " & PENDINGID))
+            Me.Sql("DELETE FROM [dbo].[Widgets] WHERE [InternalKey] = " & PENDINGID)
         End Sub
     End Class
 End Namespace
